@@ -437,6 +437,7 @@ Partial Class main
         Me.Margin = New System.Windows.Forms.Padding(4)
         Me.MaximizeBox = False
         Me.Name = "main"
+        Me.ShowInTaskbar = False
         Me.Text = "Report on  off PC"
         Me.cm.ResumeLayout(False)
         CType(Me.dg, System.ComponentModel.ISupportInitialize).EndInit()
