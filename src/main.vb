@@ -459,7 +459,7 @@ Partial Public Class main
         ' halves must change together.
         sort_time.Sort = "pc_on ASC"
 
-        Dim toltal_useful_record As Integer = sort_time.Count - 1
+        Dim toltal_useful_record As Integer = sort_time.Count
         If search_mode = 1 Then
             For i As Integer = sort_time.Count - 1 To 0 Step -1
                 if_date = CDate(sort_time(i)("pc_on"))
@@ -511,7 +511,7 @@ Partial Public Class main
                         sum_days += total_time.TotalHours
                         total_time_all_date += total_time.TotalHours
                     End If
-                    ' toltal_useful_record starts at Count - 1 and is decremented before each use,
+                    ' toltal_useful_record starts at Count and is decremented before each use,
                     ' so the first column counts down from the newest session.
                     Dim index As Integer = dg.Rows.Add(toltal_useful_record, time_on.ToString(time_ontime), time_off.ToString(time_ontime), Convert_Hours_String(total_time.TotalHours), device)
                     dg.Rows(index).Cells(4).Style.Font = columnstyle_header.Font
