@@ -653,11 +653,12 @@ Partial Public Class main
     End Sub
 
     ''' <summary>
-    ''' cform must be set before Application.Exit. Otherwise FormClosing would cancel the exit.
+    ''' cform must be set before the main form is closed. Otherwise FormClosing would cancel the
+    ''' close. Closing the form, not Application.Exit, raises FormClosed, which records the session.
     ''' </summary>
     Private Sub CloseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles cm_close.Click
         cform = True
-        Application.Exit()
+        Me.Close()
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
