@@ -1283,6 +1283,9 @@ Partial Public Class main
                 db_loc = $"{fdb.SelectedPath}{Medatatype}"
                 My.Settings.db_location = db_loc
                 My.Settings.Save()
+                Using sw = New StreamWriter(setting_db)
+                    sw.WriteLine(db_loc)
+                End Using
                 ds.WriteXml(db_loc, XmlWriteMode.WriteSchema)
                 MessageBox.Show("Database location changed to: " & db_loc, "Database Location", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 lb_loc.Text = db_loc

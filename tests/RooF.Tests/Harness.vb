@@ -10,6 +10,7 @@ Module Harness
         Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "ReportonoffPC")
     Public ReadOnly Said As New List(Of String)
     Private answering As Timer
+    Private Const flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     ''' <summary>A closed session: pc_on, pc_off = pc_on + hours, spent_time = hours, device.</summary>
     Public Function Session(pc_on As Date, hours As Double, Optional device As String = "dev1") As Object()
@@ -80,16 +81,16 @@ Module Harness
                 If dialog Is Nothing OrElse queue.Count = 0 Then Return
                 last = dialog
                 Dim reply = queue.Dequeue()
-                Said.Add(dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or
-                                                   Reflection.BindingFlags.Instance)?.GetValue(dialog))
+                Said.Add(dialog.GetType().GetField("msgbox_text", flags)?.GetValue(dialog))
                 Dim controls = AllControls(dialog)
                 Dim press = {reply}
                 If reply.Contains(Path.DirectorySeparatorChar) Then
                     For Each box In controls.Where(Function(c) c.GetType() Is GetType(ComboBox))
                         If CType(box, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then box.Text = reply
                     Next
+                    ' Mono's folder tree does not select a path typed into it: set it on its dialog.
                     For Each tree In controls.OfType(Of TreeView)
-                        CObj(tree).SelectedPath = reply
+                        CObj(tree.GetType().GetField("parentDialog", flags).GetValue(tree)).SelectedPath = reply
                     Next
                     press = {"OK", "Open", "Save"}
                 End If
