@@ -99,6 +99,12 @@ Module Harness
         answering.Start()
     End Sub
 
+    ''' <summary>Raises an event as its source does, through the source's own non-public handler.</summary>
+    Public Sub Raise(source As Object, handler As String, ParamArray args As Object())
+        source.GetType().GetMethod(handler, flags).Invoke(source, args)
+        Application.DoEvents()
+    End Sub
+
     Private Function AllControls(parent As Control) As List(Of Control)
         Dim all As New List(Of Control)
         For Each c As Control In parent.Controls
