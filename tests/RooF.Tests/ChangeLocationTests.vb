@@ -1,6 +1,4 @@
 Public Class ChangeLocationTests
-    Private ReadOnly Setting As String = Path.Combine(Folder, "setting_db.txt")
-
     <Fact>
     Sub New_location_without_database_gets_the_rows_and_holds_at_next_start()
         Dim f = Start(Session(Date.Today.AddDays(-1).AddHours(8), 1), Session(Date.Today.AddDays(-1).AddHours(12), 2))

@@ -2,7 +2,7 @@ Public Class CloseTests
     <Fact>
     Sub Close_menu_records_the_session_and_writes_the_file()
         Dim f = Start(Session(Date.Today.AddDays(-1).AddHours(8), 1), Session(Date.Today.AddDays(-1).AddHours(12), 2))
-        Dim db = File.ReadAllText(Path.Combine(Folder, "setting_db.txt")).Trim()
+        Dim db = Database()
         Dim host = Net.Dns.GetHostName()
         f.cm_close.PerformClick()
 
@@ -21,7 +21,7 @@ Public Class CloseTests
     <Fact>
     Sub Closing_the_window_otherwise_only_hides_it()
         Dim f = Start(Session(Date.Today.AddDays(-1).AddHours(8), 1))
-        Dim db = File.ReadAllText(Path.Combine(Folder, "setting_db.txt")).Trim()
+        Dim db = Database()
         Dim written = File.GetLastWriteTimeUtc(db)
         f.Close()
         Application.DoEvents()

@@ -8,6 +8,7 @@
 Module Harness
     Public ReadOnly Folder As String =
         Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "ReportonoffPC")
+    Public ReadOnly Setting As String = Path.Combine(Folder, "setting_db.txt")
     Public ReadOnly Said As New List(Of String)
     Private answering As Timer
     Private Const flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
@@ -37,7 +38,7 @@ Module Harness
     Public Function Start(ParamArray sessions As Object()()) As main
         Dim db = WriteDb(Path.Combine(NewFolder(), "db_roof.onof"), sessions)
         Directory.CreateDirectory(Folder)
-        File.WriteAllText(Path.Combine(Folder, "setting_db.txt"), db & vbCrLf)
+        File.WriteAllText(Setting, db & vbCrLf)
         Return ShowMain()
     End Function
 
@@ -51,6 +52,11 @@ Module Harness
         Forms.main.Show()
         Application.DoEvents()
         Return Forms.main
+    End Function
+
+    ''' <summary>The database path that setting_db.txt names.</summary>
+    Public Function Database() As String
+        Return File.ReadAllText(Setting).Trim()
     End Function
 
     Public Function Rows(file As String) As DataRowCollection

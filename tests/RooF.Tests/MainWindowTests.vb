@@ -88,7 +88,7 @@ Public Class MainWindowTests
     Sub Location_label_shows_and_hides_the_database_path()
         Dim f = Start(Session(Yesterday, 1))
         Raise(f.lb_loc, "OnClick", EventArgs.Empty)
-        Assert.Equal(File.ReadAllText(Path.Combine(Folder, "setting_db.txt")).Trim(), f.lb_loc.Text)
+        Assert.Equal(Database(), f.lb_loc.Text)
         Raise(f.lb_loc, "OnClick", EventArgs.Empty)
         Assert.Equal("Location data>", f.lb_loc.Text)
     End Sub
@@ -114,7 +114,7 @@ Public Class MainWindowTests
         Answer(reply)
         f.ms_resetdb.PerformClick()
         Assert.Equal(left, f.ds.Tables(0).Rows.Count)
-        Assert.Equal(left, Rows(File.ReadAllText(Path.Combine(Folder, "setting_db.txt")).Trim()).Count)
+        Assert.Equal(left, Rows(Database()).Count)
     End Sub
 
     <Fact>

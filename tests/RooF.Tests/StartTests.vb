@@ -22,12 +22,12 @@ Public Class StartTests
     <Fact>
     Sub First_run_creates_setting_and_schema_only_database()
         Directory.CreateDirectory(Folder)
-        File.Delete(Path.Combine(Folder, "setting_db.txt"))
+        File.Delete(Setting)
         File.Delete(Path.Combine(Folder, "db_roof.onof"))
         Answer("OK")
         Dim f = ShowMain()
         Assert.Equal("Default data base created!", Said.Single())
-        Dim db = File.ReadAllText(Path.Combine(Folder, "setting_db.txt")).Trim()
+        Dim db = Database()
         Assert.Equal(Path.Combine(Folder, "db_roof.onof"), db)
         Assert.Empty(Rows(db))
         Assert.Equal({"pc_on", "pc_off", "pc_record", "device_name", "version", "spent_time"},
