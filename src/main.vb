@@ -532,6 +532,8 @@ Partial Public Class main
 
             Next i
         ElseIf search_mode = 2 Then
+            ' Only the selected device's rows, so that index 0 is its oldest row.
+            sort_time.RowFilter = "device_name = '" & cmb_device.SelectedItem.ToString.Replace("'", "''") & "'"
             For i As Integer = sort_time.Count - 1 To 0 Step -1
                 if_date = CDate(sort_time(i)("pc_on"))
                 Dim if_record As Integer = CInt(sort_time(i)("pc_record"))

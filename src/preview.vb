@@ -219,6 +219,8 @@ Public Class preview
                 Next
 
             ElseIf temp_row_header = 2 Then
+                ' Only the selected device's rows, so that index 0 is its oldest row.
+                v.RowFilter = "device_name = '" & cmb_device.SelectedItem.ToString().Replace("'", "''") & "'"
                 For a = v.Count - 1 To 0 Step -1
                     date_On = Pds.Tables(0).Rows(a)("pc_on")
                     Dim pcon_addrecord As Integer = Pds.Tables(0).Rows(a)("pc_record")

@@ -28,7 +28,7 @@ Public Class MainWindowTests
                      Grid(f.dg))
         Assert.Equal(1.25, f.total_today)
         f.cmb_device.SelectedItem = "devB"
-        Assert.Equal($"1|{Date.Today:dd.MM.yy HH:mm}|{Date.Today.AddHours(0.5):dd.MM.yy HH:mm}|0:30|devB", Grid(f.dg).Single())
+        Assert.Equal({$"1|{Date.Today:dd.MM.yy HH:mm}|{Date.Today.AddHours(0.5):dd.MM.yy HH:mm}|0:30|devB", total(Date.Today, "0:30")}, Grid(f.dg))
         Assert.Equal(0.5, f.total_today)
         f.cmb_device.SelectedIndex = 0
         Assert.Equal(5, Grid(f.dg).Length)

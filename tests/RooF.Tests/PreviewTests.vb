@@ -53,6 +53,11 @@ Public Class PreviewTests
     Sub Filter_and_delete_device_work_on_the_preview_only()
         Dim f As main = Nothing
         Dim p = Import(f)
+        ' devA's only session is not the file's oldest: its day still gets its Total row.
+        p.cmb_device.SelectedItem = "devA"
+        Dim day = CDate(Known(0))
+        Assert.Equal({$"2|{day:dd.MM.yy HH:mm}|{day.AddHours(1):dd.MM.yy HH:mm}|1:00|devA", $"|Total {day.DayOfWeek}|{day.Day}.{MonthName(day.Month)}|1:00↑|"},
+                     Grid(p.dg))
         p.cmb_device.SelectedItem = "devB"
         Assert.Equal(2, Grid(p.dg).Count(Function(r) r.EndsWith("|devB")))
         Assert.DoesNotContain(Grid(p.dg), Function(r) r.EndsWith("|devA"))
