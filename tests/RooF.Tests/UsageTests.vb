@@ -17,10 +17,20 @@ Public Class UsageTests
         Assert.Equal("total:        4:00  (hh:mm)", t.lb_used.Text)
         Assert.Equal("average: 1:20   during 3 days ", t.lb_avg.Text)
 
+        ' The table's first session lies in the range: its day is counted too.
+        t.tp1.Value = #2026-03-01#
+        t.Button1.PerformClick()
+        Assert.Equal("total:        9:00  (hh:mm)", t.lb_used.Text)
+        Assert.Equal("average: 2:15   during 4 days ", t.lb_avg.Text)
+        t.cmb_device.SelectedIndex = 0
+        t.Button1.PerformClick()
+        Assert.Equal("total:        10:00  (hh:mm)", t.lb_used.Text)
+        Assert.Equal("average: 2:30   during 4 days ", t.lb_avg.Text)
+
         t.tp1.Value = day.AddDays(3)
         Answer("OK")
         t.Button1.PerformClick()
         Assert.Equal("Please select a valid date range.", Said.Single())
-        Assert.Equal("total:        4:00  (hh:mm)", t.lb_used.Text)
+        Assert.Equal("total:        10:00  (hh:mm)", t.lb_used.Text)
     End Sub
 End Class
