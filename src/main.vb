@@ -120,7 +120,7 @@ Partial Public Class main
             tt.SetToolTip(lb_sort, "First 5 charecter of Windows device name")
 
             Dim help_path As String =
-                "C:\Users\user\OneDrive\Documents\HelpNDoc\Output\Build chm documentation\Report on off PC.chm"
+                $"{Application.StartupPath}\Report on off PC.chm"
             roof_Help.HelpNamespace = help_path
             load_device()
             Refresh_dg()
@@ -132,7 +132,7 @@ Partial Public Class main
             Me.Hide()
         Catch ex As Exception
             MessageBox.Show($"Error: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Application.Exit()
+            Environment.Exit(1)
         End Try
     End Sub
 
@@ -277,6 +277,8 @@ Partial Public Class main
 
         ds.Tables.Add(dt)
         ds.WriteXmlSchema(db_loc)
+        ' Load's ReadXml adds the table from the file's schema, so it must not stay in ds here.
+        ds.Tables.Remove(dt)
         ' Load reads the database path from setting_db, not from this setting.
         My.Settings.db_location = db_loc
         My.Settings.Save()
