@@ -337,6 +337,10 @@ Partial Public Class main
 
             Dim hours As Integer = CInt(Math.Floor(d_time))
             Dim minutes As Integer = CInt(Math.Round((d_time - hours) * 60))
+            If minutes = 60 Then
+                hours += 1
+                minutes = 0
+            End If
             ' Lấy ký tự phân cách thập phân từ CultureInfo
             Dim decimalSeparator As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
 
@@ -489,9 +493,9 @@ Partial Public Class main
                     End If
                     'add date sumary
                     Dim temp As Integer
-                    ' A day break is detected by the day-of-month number alone. The total row uses
-                    ' the previous day's sum, then sum_days restarts with the current session.
-                    If first_date.Day <> time_on.Day Then
+                    ' A day break is detected by the date. The total row uses the previous day's
+                    ' sum, then sum_days restarts with the current session.
+                    If first_date.Date <> time_on.Date Then
                         temp = dg.Rows.Add("", "Total " & first_date.DayOfWeek.ToString, first_date.Day.ToString & "." & MonthName(first_date.Month, False), Convert_Hours_String(sum_days) & "↑")
                         first_date = time_on
                         total_time_all_date += total_time.TotalHours
@@ -558,7 +562,7 @@ Partial Public Class main
                         If count_record = 1 Then
                             first_date = time_on
                         End If
-                        If first_date.Day <> time_on.Day Then
+                        If first_date.Date <> time_on.Date Then
                             Dim index_end As Integer = dg.Rows.Add("", "Total " + first_date.DayOfWeek.ToString, first_date.Day.ToString & "." & MonthName(first_date.Month, False), Convert_Hours_String(sum_days) & "↑")
                             first_date = time_on
                             total_time_all_date += total_time.TotalHours
@@ -980,10 +984,9 @@ Partial Public Class main
                 End If
                 Dim indexday As Integer = CType(time_on.DayOfWeek, Integer)
                 dataByWeekday(indexday).Add(total_time.TotalHours)
-                If first_date.Day <> time_on.Day Then
+                If first_date.Date <> time_on.Date Then
                     first_date = time_on
                     days += 1
-                    dataByWeekday(indexday).Add(total_date)
                     total_date = 0
                     total_date += total_time.TotalHours
                     total_all_work_date += total_time.TotalHours

@@ -168,10 +168,10 @@ Public Class preview
                             temp_firstday = date_On
                         End If
 
-                        ' Days are told apart by the day-of-month number alone. The finished day's
-                        ' total is written before the current record, and the current record's
-                        ' hours start the new day's total.
-                        If Not temp_firstday.Day = date_On.Day Then ' check last day 
+                        ' Days are told apart by the date. The finished day's total is written
+                        ' before the current record, and the current record's hours start the new
+                        ' day's total.
+                        If Not temp_firstday.Date = date_On.Date Then ' check last day 
                             Dim r As Integer = dg.Rows.Add("", $"Total {temp_firstday.DayOfWeek.ToString()}", temp_firstday.Day.ToString() + "." + MonthName(temp_firstday.Month, False), Convert_Hours_String(temp_total_curday) + "↑")
                             temp_firstday = date_On
                             temp_total_firstday_double += total_spent_a_day.TotalHours
@@ -250,7 +250,7 @@ Public Class preview
                             If temp_count_day = 1 Then
                                 temp_firstday = date_On
                             End If
-                            If Not temp_firstday.Day = date_On.Day Then ' check last day 
+                            If Not temp_firstday.Date = date_On.Date Then ' check last day 
                                 Dim r As Integer = dg.Rows.Add("", $"Total {temp_firstday.DayOfWeek.ToString()}", temp_firstday.Day.ToString() + "." + MonthName(temp_firstday.Month, False), Convert_Hours_String(temp_total_curday) + "↑")
                                 temp_firstday = date_On
                                 temp_total_firstday_double += total_spent_a_day.TotalHours

@@ -62,7 +62,7 @@ Public Class time_picker
 
                         ' The session time is added in both branches; only the day counter depends
                         ' on the day change.
-                        If count_day = 0 OrElse Ex_day.Day <> pc_on.Day Then
+                        If count_day = 0 OrElse Ex_day.Date <> pc_on.Date Then
                             Ex_day = pc_on
                             count_day = count_day + 1
                             count = count + timer
@@ -88,7 +88,7 @@ Public Class time_picker
                                 Ex_day = pc_on
                             End If
 
-                            If count_day = 0 OrElse Ex_day.Day <> pc_on.Day Then
+                            If count_day = 0 OrElse Ex_day.Date <> pc_on.Date Then
                                 Ex_day = pc_on
                                 count_day = count_day + 1
                                 count = count + timer

@@ -16,6 +16,10 @@ Public Class ChartTests
         Assert.Equal(Drawing.Color.Blue, points(7).Color)
         Dim d = $"{sunday.Day}.{sunday.Month}.{sunday.Year}"
         Assert.Equal($"Average from ({d} - {d}) Total hours: 3:00", ch.Titles.Single().Text)
+
+        ' Each weekday averages its own sessions only.
+        Start(Session(Monday.AddHours(8), 1), Session(Monday.AddDays(1).AddHours(8), 2)).draw_chart_average()
+        Assert.Equal({1.0, 2.0, 0, 0, 0, 0, 0, 1.3}, Forms.chart.ch.Series.Single().Points.Select(Function(p) p.YValues(0)))
     End Sub
 
     <Fact>
