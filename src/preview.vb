@@ -382,9 +382,13 @@ No= Add to current table without clear.
                 Pds.Clear()
                 Refresh_dg()
             ElseIf ynex = MsgBoxResult.No Then
-                ' This branch takes every Pds row, whatever the device filter. With any pc_on
-                ' overlap, only non-overlapping rows are appended; with none, the whole table is
-                ' merged.
+                ' With a device chosen, only its rows are taken. With any pc_on overlap, only
+                ' non-overlapping rows are appended; with none, the whole table is merged.
+                If cmb_device.SelectedIndex > 0 Then
+                    For i = Pds.Tables(0).Rows.Count - 1 To 0 Step -1
+                        If Pds.Tables(0).Rows(i)("device_name").ToString() <> cmb_device.Text Then Pds.Tables(0).Rows.RemoveAt(i)
+                    Next
+                End If
                 If check_dup_2Table(main.ds.Tables(0), Pds.Tables(0)) Then
                     Merege_Noduplicate()
                     main.ds.AcceptChanges()
@@ -559,7 +563,7 @@ No= Add to current table without clear.
                 ' Walks backwards so deleting a row does not shift the indexes still to visit.
                 ' AcceptChanges then removes the deleted rows for good.
                 For a = Pds.Tables(0).Rows.Count - 1 To 0 Step -1
-                    If Pds.Tables(0).Rows(a)("device_name") = selected_device Then
+                    If Pds.Tables(0).Rows(a)("device_name").ToString() = selected_device Then
                         Pds.Tables(0).Rows(a).Delete()
                     End If
                 Next

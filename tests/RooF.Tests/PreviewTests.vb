@@ -36,6 +36,7 @@ Public Class PreviewTests
     <Theory>
     <InlineData("Yes", "All", 3)>
     <InlineData("Yes", "devB", 2)>
+    <InlineData("No", "devA", 1)>
     <InlineData("Cancel", "All", 1)>
     Sub Add_to_db_replaces_the_main_data_only_after_yes(reply As String, device As String, count As Integer)
         Dim f As main = Nothing
@@ -61,10 +62,11 @@ Public Class PreviewTests
         p.cmb_device.SelectedItem = "devB"
         Assert.Equal(2, Grid(p.dg).Count(Function(r) r.EndsWith("|devB")))
         Assert.DoesNotContain(Grid(p.dg), Function(r) r.EndsWith("|devA"))
+        p.Pds.Tables(0).Rows.Add(day.AddDays(-5), day.AddDays(-5).AddHours(1), 4, DBNull.Value, 2, 1.0)
         Answer("Yes")
         p.Button1.PerformClick()
         Assert.Equal({"All", "devA"}, p.cmb_device.Items.Cast(Of String))
-        Assert.Equal(1, p.Pds.Tables(0).Rows.Count)
+        Assert.Equal(2, p.Pds.Tables(0).Rows.Count)
         Assert.Equal(1, f.ds.Tables(0).Rows.Count)
     End Sub
 
