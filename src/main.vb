@@ -1270,7 +1270,7 @@ Partial Public Class main
                 ' Yes loads the existing file in place of the current rows and points db_loc at
                 ' it.
                 If dr = DialogResult.Yes Then
-                    ds.Clear()
+                    ds.Reset()
                     ds.ReadXml(path_db, XmlReadMode.ReadSchema)
                     load_device()
                     Refresh_dg()
