@@ -1182,10 +1182,11 @@ Partial Public Class main
                 newrow("pc_off") = dt1.Rows(i)("pc_off")
                 newrow("spent_time") = timeSpent.TotalHours
                 newrow("pc_record") = pc_num
-                ' Imported rows are tagged with the first five characters of the machine name.
+                ' Imported rows are tagged with the first five characters of the machine name, or
+                ' all of a shorter one.
                 ' Sessions recorded in FormClosed use the two-plus-two tag, so the device list can
                 ' show both forms.
-                newrow("device_name") = pc_name.Substring(0, 5)
+                newrow("device_name") = Strings.Left(pc_name, 5)
                 newrow("version") = 2
                 dt_save.Rows.Add(newrow)
             Next

@@ -20,8 +20,8 @@ Public Class ConvertTests
         System.IO.File.Delete(converted)
         Assert.Equal({"pc_on", "pc_off", "pc_record", "device_name", "version", "spent_time"},
                      rows(0).Table.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
-        Assert.Equal({#2026-03-10 08:00#, #2026-03-10 09:30#, 1, Environment.MachineName.Substring(0, 5), 2, 1.5}, rows(0).ItemArray)
-        Assert.Equal({#2026-03-11 10:00#, #2026-03-11 10:15#, 2, Environment.MachineName.Substring(0, 5), 2, 0.25}, rows(1).ItemArray)
+        Assert.Equal({#2026-03-10 08:00#, #2026-03-10 09:30#, 1, Strings.Left(Environment.MachineName, 5), 2, 1.5}, rows(0).ItemArray)
+        Assert.Equal({#2026-03-11 10:00#, #2026-03-11 10:15#, 2, Strings.Left(Environment.MachineName, 5), 2, 0.25}, rows(1).ItemArray)
         Assert.Equal(1, f.ds.Tables(0).Rows.Count)
     End Sub
 End Class
