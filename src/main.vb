@@ -2,7 +2,6 @@ Imports ClosedXML.Excel
 Imports System.Globalization
 Imports System.IO
 Imports System.Net
-Imports System.Runtime.InteropServices
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports Microsoft.Win32
 Partial Public Class main
@@ -36,9 +35,6 @@ Partial Public Class main
 #Region "Main form"
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'Load data from database
-        Dim path_doc As String =
-            $"{Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)}\OneDrive\Documents\roof\Dekstop records\db_roof.onof"
-        Dim db_tart As String = $"{Application.StartupPath}\db_roof.onof"
         Dim pfolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData),
                                    "ReportonoffPC")
         Dim db_loc_tart As String = Path.Combine(pfolder, "db_roof.onof")
@@ -67,7 +63,6 @@ Partial Public Class main
                 db_loc = text_setting_loc.Trim
             End If
 
-            Dim archit = RuntimeInformation.OSArchitecture
             Dim os1 As String = Environment.GetEnvironmentVariable("PROCESSOR_ARCHITECTURE")
             Dim os2 As String = Environment.GetEnvironmentVariable("PROCESSOR_ARCHITEW6432")
             ' PROCESSOR_ARCHITEW6432 is set only when a 32-bit process runs on a 64-bit OS, and it
@@ -190,7 +185,7 @@ Partial Public Class main
     Private Sub Form1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Dim row_number As Integer
         Dim pc_name As String
-        Dim pc_on, pc_off As DateTime
+        Dim pc_off As DateTime
         Dim total_time As Double
         Dim myrow As DataRow
         row_number = ds.Tables("dt_timeup").Rows.Count
@@ -379,7 +374,6 @@ Partial Public Class main
             search_mode = 1
         ElseIf cmb_device.SelectedIndex > 0 Then
             search_mode = 2
-            Dim name_dv_select As String = cmb_device.SelectedItem.ToString
         End If
 
         If search_mode = 1 Then
@@ -455,7 +449,6 @@ Partial Public Class main
         ElseIf cmb_device.SelectedIndex > 0 Then
             'device select
             search_mode = 2
-            Dim name_dv_select As String = cmb_device.SelectedItem.ToString
         End If
         dg.Rows.Clear() 'Clear data grid
         'Sort by Time - DESC
@@ -676,7 +669,6 @@ Partial Public Class main
 #End Region
 
     Private Sub timer_check()
-        Dim archit = RuntimeInformation.OSArchitecture
         Dim tstart As TimeSpan = New TimeSpan()
         ' ARM uses run_time and other systems use run. Both are paused while the session is
         ' locked.
@@ -907,8 +899,6 @@ Partial Public Class main
         Next
         'Average
         shortdate(7) = "Avg"
-        Dim total_days As String() = New String() {"Monday", "Tuesday", "Wednesday", "Thursday", "Friday", "Saturday",
-            "Sunday"}
         ' Only the seven weekday points are added. The "Avg" label in slot 7 is not used in this
         ' chart.
         For i As Integer = 0 To shortdate.Length - 2
@@ -957,8 +947,8 @@ Partial Public Class main
     ''' </summary>
     Public Sub draw_chart_average()
         Dim dataByWeekday(6) As List(Of Double)
-        Dim average_total_time_all_date, average_total_days As Double
-        Dim total_date, total_all_work_date As Double
+        Dim average_total_time_all_date As Double
+        Dim total_all_work_date As Double
         Dim total_time As New TimeSpan()
         Dim fristdate As System.DateTime = ds.Tables(0).Rows(0)("pc_on")
         Dim first_date As New Date()
@@ -987,11 +977,8 @@ Partial Public Class main
                 If first_date.Date <> time_on.Date Then
                     first_date = time_on
                     days += 1
-                    total_date = 0
-                    total_date += total_time.TotalHours
                     total_all_work_date += total_time.TotalHours
                 Else
-                    total_date += total_time.TotalHours
                     total_all_work_date += total_time.TotalHours
                 End If
                 average_total_time_all_date += total_time.TotalHours

@@ -97,7 +97,6 @@ Public Class preview
                 temp_row_header = 1
             ElseIf cmb_device.SelectedIndex > 0 Then
                 temp_row_header = 2
-                Dim temp_filter_device As String = cmb_device.SelectedItem.ToString()
             End If
 
 
