@@ -74,7 +74,7 @@ Partial Public Class main
 
             run_arm = New Stopwatch
             run_arm.Start()
-            lb_version.Text = Application.ProductVersion.ToString + " © obdabex"
+            lb_version.Text = Application.ProductVersion + " © obdabex"
 
             start_ticket = Environment.TickCount
             run = New Stopwatch
@@ -295,11 +295,11 @@ Partial Public Class main
         dg.Columns(2).HeaderText = "Time Off"
         dg.Columns(3).HeaderText = "Spent"
         dg.Columns(4).HeaderText = "Device"
-        dg.Columns(0).Resizable = DataGridViewTriState.[False]
-        dg.Columns(1).Resizable = DataGridViewTriState.[False]
-        dg.Columns(2).Resizable = DataGridViewTriState.[False]
-        dg.Columns(3).Resizable = DataGridViewTriState.[False]
-        dg.Columns(4).Resizable = DataGridViewTriState.[False]
+        dg.Columns(0).Resizable = DataGridViewTriState.False
+        dg.Columns(1).Resizable = DataGridViewTriState.False
+        dg.Columns(2).Resizable = DataGridViewTriState.False
+        dg.Columns(3).Resizable = DataGridViewTriState.False
+        dg.Columns(4).Resizable = DataGridViewTriState.False
         dg.Columns(0).SortMode = DataGridViewColumnSortMode.NotSortable
         dg.Columns(1).SortMode = DataGridViewColumnSortMode.NotSortable
         dg.Columns(2).SortMode = DataGridViewColumnSortMode.NotSortable
@@ -887,9 +887,7 @@ Partial Public Class main
         Dim firstDayIndex As Integer = CType(culture_day.DateTimeFormat.FirstDayOfWeek, Integer)
         ' With FirstDayOfWeek set to Monday, firstDayIndex is 1. Skipping one name and appending
         ' it at the end gives Monday through Sunday.
-        Dim genaral_dayweek As String() = Enumerable.ToArray(Enumerable.Concat(Enumerable.Skip(days, firstDayIndex),
-                                                                                Enumerable.
-                                                                                Take(days, firstDayIndex)))
+        Dim genaral_dayweek As String() = days.Skip(firstDayIndex).Concat(days.Take(firstDayIndex)).ToArray()
         Dim shortdate As String() = New String(7) {}
 
         For i As Integer = 0 To genaral_dayweek.Length - 1
@@ -1039,9 +1037,7 @@ Partial Public Class main
         culture_day.DateTimeFormat.FirstDayOfWeek = DayOfWeek.Monday
         Dim days_ As String() = culture_day.DateTimeFormat.DayNames
         Dim firstDayIndex As Integer = CType(culture_day.DateTimeFormat.FirstDayOfWeek, Integer)
-        Dim genaral_dayweek As String() = Enumerable.ToArray(Enumerable.Concat(Enumerable.Skip(days_, firstDayIndex),
-                                                                                Enumerable.
-                                                                                Take(days_, firstDayIndex)))
+        Dim genaral_dayweek As String() = days_.Skip(firstDayIndex).Concat(days_.Take(firstDayIndex)).ToArray()
         Dim shortdate As String() = New String(7) {}
 
         For i As Integer = 0 To genaral_dayweek.Length - 1

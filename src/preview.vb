@@ -323,7 +323,7 @@ Public Class preview
     End Function
 
     Public Sub load_device()
-        Dim temp_list As List(Of String) = New List(Of String) From {}
+        Dim temp_list As List(Of String) = New List(Of String)
         For i = 0 To Pds.Tables(0).Rows.Count - 1
             If Not IsDBNull(Pds.Tables(0).Rows(i)("device_name")) Then
                 Dim temp_device As String = Pds.Tables(0).Rows(i)("device_name")
