@@ -435,12 +435,12 @@ Partial Public Class main
         Dim search_mode As Integer = -1
 
         'Create style text for row datagridview
-        Dim columnstyle As New DataGridViewCellStyle
-        Dim columnstyle_header As New DataGridViewCellStyle
-        columnstyle_header.Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
-        columnstyle.Font = New Font("Microsoft Sans Serif", 10, FontStyle.Regular)
-        columnstyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        columnstyle.ForeColor = Color.Green
+        Dim total_footer_style As New DataGridViewCellStyle
+        Dim device_style As New DataGridViewCellStyle
+        device_style.Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
+        total_footer_style.Font = New Font("Microsoft Sans Serif", 10, FontStyle.Regular)
+        total_footer_style.Alignment = DataGridViewContentAlignment.MiddleCenter
+        total_footer_style.ForeColor = Color.Green
 
         'Sort by device
         If cmb_device.SelectedIndex = 0 Then
@@ -505,7 +505,7 @@ Partial Public Class main
                         ' Assigning the whole style replaces the colour and alignment set just
                         ' above on this cell. Column 3 ends up with the shared green, centred
                         ' style.
-                        dg.Rows(temp).Cells(3).Style = columnstyle
+                        dg.Rows(temp).Cells(3).Style = total_footer_style
                     Else
                         sum_days += total_time.TotalHours
                         total_time_all_date += total_time.TotalHours
@@ -513,7 +513,7 @@ Partial Public Class main
                     ' toltal_useful_record starts at Count and is decremented before each use,
                     ' so the first column counts down from the newest session.
                     Dim index As Integer = dg.Rows.Add(toltal_useful_record, time_on.ToString(time_ontime), time_off.ToString(time_ontime), Convert_Hours_String(total_time.TotalHours), device)
-                    dg.Rows(index).Cells(4).Style.Font = columnstyle_header.Font
+                    dg.Rows(index).Cells(4).Style.Font = device_style.Font
                     ' i = 0 is the oldest row in the view, so the last day's total is added here,
                     ' after its sessions.
                     If i = 0 Then
@@ -525,7 +525,7 @@ Partial Public Class main
                         dg.Rows(index_end).Cells(4).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                         dg.Rows(index_end).Cells(2).Style.ForeColor = Color.Green
                         dg.Rows(index_end).Cells(3).Style.ForeColor = Color.Green
-                        dg.Rows(index_end).Cells(3).Style = columnstyle
+                        dg.Rows(index_end).Cells(3).Style = total_footer_style
                     End If
                 End If
 
@@ -567,13 +567,13 @@ Partial Public Class main
                             dg.Rows(index_end).Cells(2).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             dg.Rows(index_end).Cells(2).Style.ForeColor = Color.Green
                             dg.Rows(index_end).Cells(3).Style.ForeColor = Color.Green
-                            dg.Rows(index_end).Cells(3).Style = columnstyle
+                            dg.Rows(index_end).Cells(3).Style = total_footer_style
                         Else
                             sum_days += total_time.TotalHours
                             total_time_all_date += total_time.TotalHours
                         End If
                         Dim index As Integer = dg.Rows.Add(total_records, time_on.ToString(time_ontime), time_off.ToString(time_ontime), Convert_Hours_String(total_time.TotalHours), device)
-                        dg.Rows(index).Cells(4).Style.Font = columnstyle_header.Font
+                        dg.Rows(index).Cells(4).Style.Font = device_style.Font
                         If i = 0 Then
                             Dim index_end As Integer = dg.Rows.Add("", "Total " + first_date.DayOfWeek.ToString, time_on.Day.ToString & "." & MonthName(time_on.Month, False), Convert_Hours_String(sum_days) & "↑")
                             dg.Rows(index_end).Cells(1).Style.ForeColor = Color.Green
@@ -581,7 +581,7 @@ Partial Public Class main
                             dg.Rows(index_end).Cells(2).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             dg.Rows(index_end).Cells(2).Style.ForeColor = Color.Green
                             dg.Rows(index_end).Cells(3).Style.ForeColor = Color.Green
-                            dg.Rows(index_end).Cells(3).Style = columnstyle
+                            dg.Rows(index_end).Cells(3).Style = total_footer_style
                         End If
                     End If
                 End If

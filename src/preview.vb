@@ -78,15 +78,15 @@ Public Class preview
         Dim temp_total_firstday_double As Double
         Dim temp_count_day As Integer
         Dim temp_row_header As Integer = -1
-        Dim Courier_italic_small As DataGridViewCellStyle = New DataGridViewCellStyle()
-        Courier_italic_small.Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
-        Dim courier_italic_total_footer As DataGridViewCellStyle = New DataGridViewCellStyle()
-        courier_italic_total_footer.Font = New Font("Microsoft Sans Serif", 10, FontStyle.Regular)
-        courier_italic_total_footer.Alignment = DataGridViewContentAlignment.MiddleCenter
-        courier_italic_total_footer.ForeColor = Color.Green
+        Dim device_style As DataGridViewCellStyle = New DataGridViewCellStyle()
+        device_style.Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
+        Dim total_footer_style As DataGridViewCellStyle = New DataGridViewCellStyle()
+        total_footer_style.Font = New Font("Microsoft Sans Serif", 10, FontStyle.Regular)
+        total_footer_style.Alignment = DataGridViewContentAlignment.MiddleCenter
+        total_footer_style.ForeColor = Color.Green
 
-        Dim coutier_redcolor As DataGridViewCellStyle = New DataGridViewCellStyle()
-        coutier_redcolor.ForeColor = Color.Red
+        Dim duplicate_style As DataGridViewCellStyle = New DataGridViewCellStyle()
+        duplicate_style.ForeColor = Color.Red
 
         ' With Pds Nothing the grid is left as it was, not cleared.
         If Not Pds Is Nothing Then
@@ -186,19 +186,19 @@ Public Class preview
                             dg.Rows(r).Cells(3).Style.ForeColor = Color.Green
                             ' Assigning the footer style replaces the cell's earlier settings. The
                             ' footer style is itself green and centred.
-                            dg.Rows(r).Cells(3).Style = courier_italic_total_footer
+                            dg.Rows(r).Cells(3).Style = total_footer_style
                         Else
                             temp_total_curday += total_spent_a_day.TotalHours 'add TOTAL to current day
                             temp_total_firstday_double += total_spent_a_day.TotalHours
                         End If
 
                         Dim row As Integer = dg.Rows.Add(recordcount, date_On.ToString(dateParseString), date_Off.ToString(dateParseString), Convert_Hours_String(total_spent_a_day.TotalHours), device)
-                        dg.Rows(row).Cells(4).Style.Font = Courier_italic_small.Font
+                        dg.Rows(row).Cells(4).Style.Font = device_style.Font
                         ' Only an exact pc_on match against main.ds turns X and Time On red. A
                         ' different minute on the same day is not flagged.
                         If List_Dup_Day.Contains(date_On) Then
-                            dg.Rows(row).Cells(0).Style = coutier_redcolor
-                            dg.Rows(row).Cells(1).Style = coutier_redcolor
+                            dg.Rows(row).Cells(0).Style = duplicate_style
+                            dg.Rows(row).Cells(1).Style = duplicate_style
                         End If
 
                         ' The closing total for the oldest day is written only when index 0 itself
@@ -212,7 +212,7 @@ Public Class preview
                             dg.Rows(e).Cells(4).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             dg.Rows(e).Cells(2).Style.ForeColor = Color.Green
                             dg.Rows(e).Cells(3).Style.ForeColor = Color.Green
-                            dg.Rows(e).Cells(3).Style = courier_italic_total_footer
+                            dg.Rows(e).Cells(3).Style = total_footer_style
                         End If
                     End If
                 Next
@@ -263,17 +263,17 @@ Public Class preview
                                 dg.Rows(r).Cells(4).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                                 dg.Rows(r).Cells(2).Style.ForeColor = Color.Green
                                 dg.Rows(r).Cells(3).Style.ForeColor = Color.Green
-                                dg.Rows(r).Cells(3).Style = courier_italic_total_footer
+                                dg.Rows(r).Cells(3).Style = total_footer_style
                             Else
                                 temp_total_curday += total_spent_a_day.TotalHours 'add TOTAL to current day
                                 temp_total_firstday_double += total_spent_a_day.TotalHours
                             End If
 
                             Dim row As Integer = dg.Rows.Add(recordcount, date_On.ToString(dateParseString), date_Off.ToString(dateParseString), Convert_Hours_String(total_spent_a_day.TotalHours), device)
-                            dg.Rows(row).Cells(4).Style.Font = Courier_italic_small.Font
+                            dg.Rows(row).Cells(4).Style.Font = device_style.Font
                             If List_Dup_Day.Contains(date_On) Then
-                                dg.Rows(row).Cells(0).Style = coutier_redcolor
-                                dg.Rows(row).Cells(1).Style = coutier_redcolor
+                                dg.Rows(row).Cells(0).Style = duplicate_style
+                                dg.Rows(row).Cells(1).Style = duplicate_style
                             End If
                             If a = 0 Then
                                 Dim e As Integer = dg.Rows.Add("", $"Total {temp_firstday.DayOfWeek.ToString()}", date_On.Day.ToString() + "." + MonthName(date_On.Month, False), Convert_Hours_String(temp_total_curday) + "↑")
@@ -284,7 +284,7 @@ Public Class preview
                                 dg.Rows(e).Cells(4).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                                 dg.Rows(e).Cells(2).Style.ForeColor = Color.Green
                                 dg.Rows(e).Cells(3).Style.ForeColor = Color.Green
-                                dg.Rows(e).Cells(3).Style = courier_italic_total_footer
+                                dg.Rows(e).Cells(3).Style = total_footer_style
                             End If
                         End If
                     End If
