@@ -105,7 +105,7 @@ Partial Public Class main
             Startup_check()
 
             ShowInTaskbar = False
-            Dg_intial() 'Create column for datagridview
+            Dg_initial() 'Create column for datagridview
             Time_on = Date.Now
             lb_timeStart.Text = "Time start: " + Time_on.Hour.ToString + ":" + Time_on.Minute.ToString
             Timer1.Enabled = True
@@ -279,7 +279,7 @@ Partial Public Class main
         My.Settings.Save()
     End Sub
 
-    Private Sub Dg_intial()
+    Private Sub Dg_initial()
         'Initial Data grid view
         dg.ColumnCount = 5
         dg.MultiSelect = False
@@ -458,7 +458,7 @@ Partial Public Class main
         ' halves must change together.
         sort_time.Sort = "pc_on ASC"
 
-        Dim toltal_useful_record As Integer = sort_time.Count
+        Dim total_useful_record As Integer = sort_time.Count
         If search_mode = 1 Then
             For i As Integer = sort_time.Count - 1 To 0 Step -1
                 if_date = CDate(sort_time(i)("pc_on"))
@@ -480,7 +480,7 @@ Partial Public Class main
                         total_time = TimeSpan.FromHours(sort_time(i)("spent_time"))
                     End If
 
-                    toltal_useful_record -= 1
+                    total_useful_record -= 1
                     If total_days = 1 Then
                         first_date = time_on
                     End If
@@ -510,9 +510,9 @@ Partial Public Class main
                         sum_days += total_time.TotalHours
                         total_time_all_date += total_time.TotalHours
                     End If
-                    ' toltal_useful_record starts at Count and is decremented before each use,
+                    ' total_useful_record starts at Count and is decremented before each use,
                     ' so the first column counts down from the newest session.
-                    Dim index As Integer = dg.Rows.Add(toltal_useful_record, time_on.ToString(time_ontime), time_off.ToString(time_ontime), Convert_Hours_String(total_time.TotalHours), device)
+                    Dim index As Integer = dg.Rows.Add(total_useful_record, time_on.ToString(time_ontime), time_off.ToString(time_ontime), Convert_Hours_String(total_time.TotalHours), device)
                     dg.Rows(index).Cells(4).Style.Font = device_style.Font
                     ' i = 0 is the oldest row in the view, so the last day's total is added here,
                     ' after its sessions.
@@ -550,7 +550,7 @@ Partial Public Class main
                         time_off = sort_time(i)("pc_off")
                         time_on = sort_time(i)("pc_on")
                         total_time = TimeSpan.FromHours(sort_time(i)("spent_time"))
-                        toltal_useful_record -= 1
+                        total_useful_record -= 1
                         total_records += 1
                         If count_record = 1 Then
                             first_date = time_on
@@ -680,12 +680,12 @@ Partial Public Class main
         ' Today's total is the saved sessions from today plus the current session's elapsed time.
         ' total_today is recomputed only at load and on device change, so the current session is
         ' never counted twice before it is saved at exit.
-        Dim toltaltoday = tstart.TotalHours + total_today
+        Dim today_with_session = tstart.TotalHours + total_today
         ' This rewrites the label set in Load, now with two-digit fields. For example, 9:5 becomes
         ' 09:05.
         lb_timeStart.Text = "Time start: " + Time_on.Hour.ToString("D2") + ":" + Time_on.Minute.ToString("D2")
         lb_tup.Text = Convert_Hours_String(tstart.TotalHours)
-        lb_ttoday.Text = Convert_Hours_String(toltaltoday)
+        lb_ttoday.Text = Convert_Hours_String(today_with_session)
     End Sub
 
     ''' <summary>
@@ -780,7 +780,7 @@ Partial Public Class main
         MessageBox.Show("Rows after index " & index & " have been deleted from the DataTable.")
     End Sub
 
-    Private Sub Creat_enorm_date()
+    Private Sub Create_enormous_data()
         Dim startDate As New DateTime(2021, 1, 1, 0, 0, 0)
 
         For i As Integer = 0 To 3000
@@ -887,13 +887,13 @@ Partial Public Class main
         Dim firstDayIndex As Integer = CType(culture_day.DateTimeFormat.FirstDayOfWeek, Integer)
         ' With FirstDayOfWeek set to Monday, firstDayIndex is 1. Skipping one name and appending
         ' it at the end gives Monday through Sunday.
-        Dim genaral_dayweek As String() = days.Skip(firstDayIndex).Concat(days.Take(firstDayIndex)).ToArray()
+        Dim monday_first_days As String() = days.Skip(firstDayIndex).Concat(days.Take(firstDayIndex)).ToArray()
         Dim shortdate As String() = New String(7) {}
 
-        For i As Integer = 0 To genaral_dayweek.Length - 1
+        For i As Integer = 0 To monday_first_days.Length - 1
             ' Labels are the first three characters of each culture day name, so every name needs
             ' at least three characters.
-            shortdate(i) = genaral_dayweek(i).Substring(0, 3)
+            shortdate(i) = monday_first_days(i).Substring(0, 3)
         Next
         'Average
         shortdate(7) = "Avg"
@@ -948,7 +948,7 @@ Partial Public Class main
         Dim average_total_time_all_date As Double
         Dim total_all_work_date As Double
         Dim total_time As New TimeSpan()
-        Dim fristdate As System.DateTime = ds.Tables(0).Rows(0)("pc_on")
+        Dim first_row_date As System.DateTime = ds.Tables(0).Rows(0)("pc_on")
         Dim first_date As New Date()
         Dim days As Integer = 1
         Dim lastdate As DateTime = ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)("pc_on")
@@ -1037,11 +1037,11 @@ Partial Public Class main
         culture_day.DateTimeFormat.FirstDayOfWeek = DayOfWeek.Monday
         Dim days_ As String() = culture_day.DateTimeFormat.DayNames
         Dim firstDayIndex As Integer = CType(culture_day.DateTimeFormat.FirstDayOfWeek, Integer)
-        Dim genaral_dayweek As String() = days_.Skip(firstDayIndex).Concat(days_.Take(firstDayIndex)).ToArray()
+        Dim monday_first_days As String() = days_.Skip(firstDayIndex).Concat(days_.Take(firstDayIndex)).ToArray()
         Dim shortdate As String() = New String(7) {}
 
-        For i As Integer = 0 To genaral_dayweek.Length - 1
-            shortdate(i) = genaral_dayweek(i).Substring(0, 3)
+        For i As Integer = 0 To monday_first_days.Length - 1
+            shortdate(i) = monday_first_days(i).Substring(0, 3)
         Next
         'Average
         shortdate(7) = "Avg"
@@ -1063,7 +1063,7 @@ Partial Public Class main
         Dim searchedDayString As String
         Dim total_workTime As String
         Dim formattedString As String
-        adjustedDateString = $"{fristdate.Day}.{fristdate.Month}.{fristdate.Year}"
+        adjustedDateString = $"{first_row_date.Day}.{first_row_date.Month}.{first_row_date.Year}"
 
         ' Tạo và thêm tiêu đề mới
         searchedDayString = $"{lastdate.Day}.{lastdate.Month}.{lastdate.Year}"

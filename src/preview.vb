@@ -22,13 +22,13 @@ Public Class preview
 
     End Class
     Private Sub preview_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dg_intial()
+        Dg_initial()
         Refresh_dg()
 
         dg.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         Dim dgwidth As Integer
         dgwidth = dg.Width
-        ' Same proportions as preview_Resize. These replace the fixed widths set in Dg_intial.
+        ' Same proportions as preview_Resize. These replace the fixed widths set in Dg_initial.
         dg.Columns(0).Width = dgwidth * 0.1 ' 10% for column x    (43/436 = 0.09867)
         dg.Columns(1).Width = dgwidth * 0.3 ' 30% for column on  (139/436 = 0.318)
         dg.Columns(2).Width = dgwidth * 0.3 ' 30% for column off (140/436 = 0.32)
@@ -37,7 +37,7 @@ Public Class preview
     End Sub
 
 
-    Private Sub Dg_intial()
+    Private Sub Dg_initial()
         dg.MultiSelect = False
         dg.RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.DisableResizing
         dg.RowHeadersWidth = 25
@@ -297,12 +297,12 @@ Public Class preview
         ' Example: 1.75 gives 1 h and 45 min, so "1:45". The Integer conversion rounds, so 2.9999
         ' gives 60 min, which is carried to "3:00".
         Dim hours As Integer = Math.Floor(d_time)
-        Dim minues As Integer = (d_time - hours) * 60
-        If minues = 60 Then
+        Dim minutes As Integer = (d_time - hours) * 60
+        If minutes = 60 Then
             hours += 1
-            minues = 0
+            minutes = 0
         End If
-        Dim result As String = String.Format("{0}:{1:D2}", hours, minues)
+        Dim result As String = String.Format("{0}:{1:D2}", hours, minutes)
         Return result
     End Function
 
@@ -314,9 +314,9 @@ Public Class preview
     Private Function Convert_Hours_double(d_time As Double) As Double
         Try
             Dim hours As Integer = Math.Floor(d_time)
-            Dim minues As Integer = (d_time - hours) * 60
+            Dim minutes As Integer = (d_time - hours) * 60
             Dim decimalSeparator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
-            Convert_Hours_double = String.Format("{0}{1}{2:D2}", hours, decimalSeparator, minues)
+            Convert_Hours_double = String.Format("{0}{1}{2:D2}", hours, decimalSeparator, minutes)
         Catch ex As Exception
 
         End Try
@@ -389,7 +389,7 @@ No= Add to current table without clear.
                     Next
                 End If
                 If check_dup_2Table(main.ds.Tables(0), Pds.Tables(0)) Then
-                    Merege_Noduplicate()
+                    Merge_Noduplicate()
                     main.ds.AcceptChanges()
                 Else
                     main.ds.Tables(0).Merge(Pds.Tables(0))
@@ -473,7 +473,7 @@ No= Add to current table without clear.
         Return ret
     End Function
 
-    Public Function Merege_No_duplicate(tA As DataTable, tB As DataTable) As DataTable
+    Public Function Merge_No_duplicate(tA As DataTable, tB As DataTable) As DataTable
         Dim T1 As DataTable = tA
         Dim t2 As DataTable = tB
         Dim ret As DataTable = T1.Clone
@@ -496,7 +496,7 @@ No= Add to current table without clear.
     ''' ItemArray, so Pds keeps its own. Two Pds rows sharing a time that is new to main.ds are both
     ''' added.
     ''' </summary>
-    Public Sub Merege_Noduplicate()
+    Public Sub Merge_Noduplicate()
         Dim listA As List(Of DateTime) = New List(Of DateTime)
         Dim listB As List(Of DateTime) = New List(Of DateTime)
         Dim Dup_List As List(Of DateTime) = New List(Of DateTime)

@@ -5,11 +5,11 @@ Public Class time_picker
             MsgBox("Please select a valid date range.")
             Exit Sub
         End If
-        calucate_time()
+        calculate_time()
     End Sub
     ''' <summary>
     ''' Rebuilds the device list from the first table of main.ds, skipping null and duplicate names.
-    ''' Index 0 is always "All", which calucate_time relies on.
+    ''' Index 0 is always "All", which calculate_time relies on.
     ''' </summary>
     Sub load_device()
         Dim device_name As New List(Of String)()
@@ -26,7 +26,7 @@ Public Class time_picker
         cmb_device.Items.AddRange(device_name.ToArray())
         cmb_device.SelectedIndex = 0
     End Sub
-    Sub calucate_time()
+    Sub calculate_time()
         Dim sort_by_device_name As String = Nothing
         Dim sort_option As Integer = -1
         'if sort_option = 1 then all else is  not

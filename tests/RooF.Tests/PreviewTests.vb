@@ -85,7 +85,7 @@ Public Class PreviewTests
 
         p.Pds = New DataSet
         p.Pds.Tables.Add(other)
-        p.Merege_Noduplicate()
+        p.Merge_Noduplicate()
         Assert.Equal({"devA", "devB", "devB"}, f.ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("device_name")))
     End Sub
 End Class
