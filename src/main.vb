@@ -27,7 +27,7 @@ Partial Public Class main
     Public date_loadfile As Date
     Public start_ticket As Integer
     Public OS As String
-    Public Medatatype As String = "\db_roof.onof"
+    Public db_file_name As String = "\db_roof.onof"
     Public total_today As Double
     Public setting_db As String
 #End Region
@@ -37,7 +37,7 @@ Partial Public Class main
         'Load data from database
         Dim pfolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData),
                                    "ReportonoffPC")
-        Dim db_loc_tart As String = Path.Combine(pfolder, "db_roof.onof")
+        Dim default_db_loc As String = Path.Combine(pfolder, "db_roof.onof")
 
         setting_db = Path.Combine(pfolder, "setting_db.txt")
         If Not Directory.Exists(pfolder) Then
@@ -51,15 +51,15 @@ Partial Public Class main
             ' setting_db holds one line, the database path. On first run it is created pointing to
             ' the LocalApplicationData folder.
             If Not fileinfo_setting.Exists Then
-                Dim a = New StreamWriter(setting_db)
-                a.WriteLine($"{db_loc_tart}")
-                a.Close()
-                db_loc = db_loc_tart.Trim
+                Dim writer = New StreamWriter(setting_db)
+                writer.WriteLine($"{default_db_loc}")
+                writer.Close()
+                db_loc = default_db_loc.Trim
             Else
-                Dim ab As StreamReader
-                ab = New StreamReader(setting_db)
-                Dim text_setting_loc As String = ab.ReadToEnd()
-                ab.Close()
+                Dim reader As StreamReader
+                reader = New StreamReader(setting_db)
+                Dim text_setting_loc As String = reader.ReadToEnd()
+                reader.Close()
                 db_loc = text_setting_loc.Trim
             End If
 
@@ -1059,16 +1059,16 @@ Partial Public Class main
         My.Forms.chart.ch.Titles.Clear()
 
         'Draw Title Avg (From-to time)
-        Dim adjustedDateString As String
-        Dim searchedDayString As String
+        Dim dayFrom As String
+        Dim dayUntil As String
         Dim total_workTime As String
         Dim formattedString As String
-        adjustedDateString = $"{first_row_date.Day}.{first_row_date.Month}.{first_row_date.Year}"
+        dayFrom = $"{first_row_date.Day}.{first_row_date.Month}.{first_row_date.Year}"
 
         ' Tạo và thêm tiêu đề mới
-        searchedDayString = $"{lastdate.Day}.{lastdate.Month}.{lastdate.Year}"
+        dayUntil = $"{lastdate.Day}.{lastdate.Month}.{lastdate.Year}"
         total_workTime = Convert_Hours_String(total_all_work_date)
-        formattedString = $"Average from ({adjustedDateString} - {searchedDayString}) Total hours: {total_workTime}"
+        formattedString = $"Average from ({dayFrom} - {dayUntil}) Total hours: {total_workTime}"
         Dim title As New Title()
         title.Text = formattedString
         title.Font = New Font("Arial", 12, FontStyle.Italic)
@@ -1234,7 +1234,7 @@ Partial Public Class main
     End Sub
 
     ''' <summary>
-    ''' The database file name always comes from Medatatype, which starts with a backslash and is
+    ''' The database file name always comes from db_file_name, which starts with a backslash and is
     ''' appended to the chosen folder.
     ''' </summary>
     Private Sub ms_changedbL_Click(sender As Object, e As EventArgs) Handles ms_changedbL.Click
@@ -1247,7 +1247,7 @@ Partial Public Class main
           vbCrLf + "Yes: Change the location and reload the existing table (the current table will be cleared). " + vbCrLf +
           "No: Change the location without reloading the database. "
         If dlgResult = DialogResult.OK Then
-            Dim path_db As String = $"{fdb.SelectedPath}{Medatatype}"
+            Dim path_db As String = $"{fdb.SelectedPath}{db_file_name}"
             Dim ifdb = New FileInfo(path_db)
             If ifdb.Exists Then
                 Dim dr As DialogResult = MessageBox.Show(reload_db, "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
@@ -1271,7 +1271,7 @@ Partial Public Class main
             Else
                 ' When no file exists in the chosen folder, the current rows are written there at
                 ' once, so the new location starts as a copy.
-                db_loc = $"{fdb.SelectedPath}{Medatatype}"
+                db_loc = $"{fdb.SelectedPath}{db_file_name}"
                 My.Settings.db_location = db_loc
                 My.Settings.Save()
                 Using sw = New StreamWriter(setting_db)
